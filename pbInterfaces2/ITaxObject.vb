@@ -1,0 +1,5 @@
+''' <summary>
+''' A withholding calculator, as the selectors return it.
+''' </summary>
+Public Interface ITaxObject
+End Interface
