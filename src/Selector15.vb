@@ -349,7 +349,7 @@ Public NotInheritable Class Selector15
     Public Overrides Function SelectByImplementationDate(ByVal ObjId As pbInterfaces2.pbTaxObjId, ByVal ImpDate As Date) As ITaxObject
         Select Case ObjId
             Case pbInterfaces2.pbTaxObjId.MO
-                If ImpDate < New Date(mCatalogYear, 1, 6) Then Return New alteviaMO1401(mDemo)
+                If ImpDate < New Date(mCatalogYear, 1, 5) Then Return New alteviaMO1401(mDemo)
                 Return New alteviaMO1501(mDemo)
             Case pbInterfaces2.pbTaxObjId.DC
                 ' This cutoff equals the ImplementationDate of revision 2015-B.1. An ImpDate of

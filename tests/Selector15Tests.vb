@@ -55,8 +55,8 @@ Public Class Selector15Tests
     <Fact>
     Public Sub ImplementationDateRules()
         Dim Sel As ISelector = New Selector15()
-        Assert.Equal("alteviaMO1401", Imp(Sel, pbTaxObjId.MO, 2015, 1, 5))
-        Assert.Equal("alteviaMO1501", Imp(Sel, pbTaxObjId.MO, 2015, 1, 6))
+        Assert.Equal("alteviaMO1401", Imp(Sel, pbTaxObjId.MO, 2015, 1, 4))
+        Assert.Equal("alteviaMO1501", Imp(Sel, pbTaxObjId.MO, 2015, 1, 5))
         Assert.Equal("alteviaDC1501", Imp(Sel, pbTaxObjId.DC, 2015, 1, 27))
         Assert.Equal("alteviaDC1502", Imp(Sel, pbTaxObjId.DC, 2015, 1, 28))
         Assert.Equal("alteviaND1501", Imp(Sel, pbTaxObjId.ND, 2015, 6, 9))
