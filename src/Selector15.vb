@@ -70,7 +70,7 @@ Public NotInheritable Class Selector15
             .ReleaseDate = New Date(mCatalogYear, 10, 31)
             .RevisionCode = "2015-C.2"
         End With
-        mCatalogRevisions.Add(CType(tmp, ICatalogRevision))
+        mCatalogRevisions.Add(tmp)
 
         tmp = New Altevia.TaxEngine.TaxObjects.AlteviaCatalogRevision()
         With tmp
@@ -80,7 +80,7 @@ Public NotInheritable Class Selector15
             .ReleaseDate = New Date(mCatalogYear, 8, 10)
             .RevisionCode = "2015-C.1"
         End With
-        mCatalogRevisions.Add(CType(tmp, ICatalogRevision))
+        mCatalogRevisions.Add(tmp)
 
         tmp = New Altevia.TaxEngine.TaxObjects.AlteviaCatalogRevision()
         With tmp
@@ -90,7 +90,7 @@ Public NotInheritable Class Selector15
             .ReleaseDate = New Date(mCatalogYear, 8, 1)
             .RevisionCode = "2015-C"
         End With
-        mCatalogRevisions.Add(CType(tmp, ICatalogRevision))
+        mCatalogRevisions.Add(tmp)
 
         tmp = New Altevia.TaxEngine.TaxObjects.AlteviaCatalogRevision()
         With tmp
@@ -100,7 +100,7 @@ Public NotInheritable Class Selector15
             .ReleaseDate = New Date(mCatalogYear, 7, 2)
             .RevisionCode = "2015-B.5"
         End With
-        mCatalogRevisions.Add(CType(tmp, ICatalogRevision))
+        mCatalogRevisions.Add(tmp)
 
         tmp = New Altevia.TaxEngine.TaxObjects.AlteviaCatalogRevision()
         With tmp
@@ -110,7 +110,7 @@ Public NotInheritable Class Selector15
             .ReleaseDate = New Date(mCatalogYear, 6, 25)
             .RevisionCode = "2015-B.4"
         End With
-        mCatalogRevisions.Add(CType(tmp, ICatalogRevision))
+        mCatalogRevisions.Add(tmp)
 
         tmp = New Altevia.TaxEngine.TaxObjects.AlteviaCatalogRevision()
         With tmp
@@ -120,7 +120,7 @@ Public NotInheritable Class Selector15
             .ReleaseDate = New Date(mCatalogYear, 6, 10)
             .RevisionCode = "2015-B.3"
         End With
-        mCatalogRevisions.Add(CType(tmp, ICatalogRevision))
+        mCatalogRevisions.Add(tmp)
 
         tmp = New Altevia.TaxEngine.TaxObjects.AlteviaCatalogRevision()
         With tmp
@@ -130,7 +130,7 @@ Public NotInheritable Class Selector15
             .ReleaseDate = New Date(mCatalogYear, 5, 12)
             .RevisionCode = "2015-B.2"
         End With
-        mCatalogRevisions.Add(CType(tmp, ICatalogRevision))
+        mCatalogRevisions.Add(tmp)
 
         tmp = New Altevia.TaxEngine.TaxObjects.AlteviaCatalogRevision()
         With tmp
@@ -140,7 +140,7 @@ Public NotInheritable Class Selector15
             .ReleaseDate = New Date(mCatalogYear, 1, 28)
             .RevisionCode = "2015-B.1"
         End With
-        mCatalogRevisions.Add(CType(tmp, ICatalogRevision))
+        mCatalogRevisions.Add(tmp)
 
         tmp = New Altevia.TaxEngine.TaxObjects.AlteviaCatalogRevision()
         With tmp
@@ -150,7 +150,7 @@ Public NotInheritable Class Selector15
             .ReleaseDate = New Date(mCatalogYear, 1, 15)
             .RevisionCode = "2015-B"
         End With
-        mCatalogRevisions.Add(CType(tmp, ICatalogRevision))
+        mCatalogRevisions.Add(tmp)
 
         tmp = New Altevia.TaxEngine.TaxObjects.AlteviaCatalogRevision()
         With tmp
@@ -160,7 +160,7 @@ Public NotInheritable Class Selector15
             .ReleaseDate = New Date(mCatalogYear, 1, 5)
             .RevisionCode = "2015-A.5"
         End With
-        mCatalogRevisions.Add(CType(tmp, ICatalogRevision))
+        mCatalogRevisions.Add(tmp)
 
         tmp = New Altevia.TaxEngine.TaxObjects.AlteviaCatalogRevision()
         With tmp
@@ -172,7 +172,7 @@ Public NotInheritable Class Selector15
             .ReleaseDate = New Date(2014, 12, 30)
             .RevisionCode = "2015-A.4"
         End With
-        mCatalogRevisions.Add(CType(tmp, ICatalogRevision))
+        mCatalogRevisions.Add(tmp)
     End Sub
     ''' <summary>
     ''' Fed and NoTaxObj skip the license check. Any other id must pass IsValid first, so an id with
