@@ -73,6 +73,6 @@ Public Class Selector15Tests
         Assert.Equal("2015-C.2", Revisions(0).RevisionCode)
         Assert.Equal("2015-A.4", Revisions(10).RevisionCode)
         Assert.Equal(New Date(2014, 12, 30), Revisions(10).ReleaseDate)
-        Assert.Same(Revisions, CType(New Selector15(True, pbTaxObjId.AL), ISelector).Revisions)
+        Assert.Same(Revisions, New Selector15(True, pbTaxObjId.AL).Revisions)
     End Sub
 End Class
